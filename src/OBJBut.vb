@@ -19,7 +19,7 @@ Public Class OBJBut
     Private Const GFL_LOCAL = 1
     Private Const GFL_UNC = 4
 
-    Private m_vbh As New VBHelpers
+    Private m_vbh As New LMWebCreatorKernelRes11.VBHelpers
     Private m_ResMan As System.Resources.ResourceManager = New System.Resources.ResourceManager("EldaVo.strings", Me.GetType().Assembly)
 
     Public Class Label
@@ -246,6 +246,10 @@ Public Class OBJBut
     Public Const But2D = 1
     Public Const But3D = 2
     Public Const ButBitmap = 3
+    Public Enum e_TYPESTYLE
+        TYPESTYLEBUT_2D = But2D
+        TYPESTYLEBUT_IMAGE = ButBitmap
+    End Enum
     Public m_style As Integer = But2D
 
     Public m_labelup As New Label ' objet label pour le centrage
@@ -959,7 +963,7 @@ Public Class OBJBut
     Public Overrides Sub DrawThumbnail(ByVal graf As Graphics, ByVal wi As Integer, ByVal hi As Integer)
         Dim xi, yi As Integer
         Dim dwi, dhi As Integer
-        VBHelpers.GetBestFitRect(Me.m_objectwrp.w, Me.m_objectwrp.h, wi, hi, xi, yi, dwi, dhi)
+        LMWebCreatorKernelRes11.VBHelpers.GetBestFitRect(Me.m_objectwrp.w, Me.m_objectwrp.h, wi, hi, xi, yi, dwi, dhi)
         ' Thumbnails keep the aspect ratio and scale the label font with the reduced size.
         SelectiveDraw(graf, xi, yi, dwi, dhi, True)
     End Sub
@@ -968,10 +972,10 @@ Public Class OBJBut
         Dim filename As String = ""
         m_kernel.GetCurrentHTMLName(filename)
         Dim f As New System.IO.FileInfo(filename)
-        System.IO.Directory.CreateDirectory(f.DirectoryName + "\buttons")
+        System.IO.Directory.CreateDirectory(System.IO.Path.Combine(f.DirectoryName, "buttons"))
         ' Example: page C:\site\index.html, object But1, suffix "up" gives
         ' C:\site\buttons\index_But1up.png. The folder is created if missing.
-        Return f.DirectoryName + "\buttons\" + f.Name.Substring(0, f.Name.Length - f.Extension.Length) + "_" + Me.m_objectwrp.objectname + suffix + ".png"
+        Return System.IO.Path.Combine(f.DirectoryName, "buttons", f.Name.Substring(0, f.Name.Length - f.Extension.Length) + "_" + Me.m_objectwrp.objectname + suffix + ".png")
     End Function
 
     Public Function ExportDrawToFile(ByVal butidx As Integer, ByVal backtrans As Boolean) As String
@@ -1379,7 +1383,7 @@ Public Class OBJBut
             m_objectwrp.GetEventsName(eventnames)
             Dim usercodeobject As LMScriptParserPrj11.CLMScriptParser10
 
-            usercodeobject = CType(Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(New Guid("67B449BB-65FF-410C-BDA2-C0E9E2DB3045"))), LMScriptParserPrj11.CLMScriptParser10)
+            usercodeobject = New LMScriptParserPrj11.CLMScriptParser10
             For Each eventname As String In eventnames
                 Dim function_to_call As String = Me.ObjectName + "_" + eventname
                 Dim startpos, endpos As Integer
@@ -1396,7 +1400,7 @@ Public Class OBJBut
     Public Overrides Function ExportToDHTML(ByVal fio As KernFileIO.KernFileIO, ByVal userid As String, ByVal strBaseParam As String) As Boolean
         Dim params() As String
 
-        params = VBHelpers.LMSplitString(strBaseParam, ",")
+        params = LMWebCreatorKernelRes11.VBHelpers.LMSplitString(strBaseParam, ",")
 
         Dim b As LMHypKernelWrp11.CLMBranch = Nothing
         Dim bmore As LMHypKernelWrp11.CLMBranch = Nothing

@@ -588,7 +588,7 @@ Public Class TabButton
         Dim i As Integer
         Dim color As String
 
-        m_button.m_masksUp.Count()
+        Max0 = m_button.m_masksUp.Count()
         If Max0 = 0 Then UCBitmapRaised.UcLibColorCombo1.Visible = False
         If Max0 < 2 Then UCBitmapRaised.UcLibColorCombo2.Visible = False
         For i = 0 To Max0 - 1
@@ -603,7 +603,7 @@ Public Class TabButton
             End Select
         Next
 
-        m_button.m_masksDn.Count()
+        Max0 = m_button.m_masksDn.Count()
         If Max0 = 0 Then UCBitmapPressed.UcLibColorCombo1.Visible = False
         If Max0 < 2 Then UCBitmapPressed.UcLibColorCombo2.Visible = False
         For i = 0 To Max0 - 1
@@ -618,7 +618,7 @@ Public Class TabButton
             End Select
         Next
 
-        m_button.m_masksOver.Count()
+        Max0 = m_button.m_masksOver.Count()
         If Max0 = 0 Then UCBitmapOver.UcLibColorCombo1.Visible = False
         If Max0 < 2 Then UCBitmapOver.UcLibColorCombo2.Visible = False
         For i = 0 To Max0 - 1
@@ -1029,7 +1029,7 @@ Public Class TabButton
         Dim i As Integer
         If m_blnInitDone = False Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
-        m_button.m_masksUp.Count()
+        Max0 = m_button.m_masksUp.Count()
         If Max0 = 0 Then Exit Sub
         filenames = New String(Max0 - 1) {}
         colors = New String(Max0 - 1) {}
@@ -1057,7 +1057,7 @@ Public Class TabButton
         Dim i As Integer
         If m_blnInitDone = False Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
-        m_button.m_masksUp.Count()
+        Max0 = m_button.m_masksUp.Count()
         If Max0 < 2 Then Exit Sub
         filenames = New String(Max0 - 1) {}
         colors = New String(Max0 - 1) {}
@@ -1085,7 +1085,7 @@ Public Class TabButton
         Dim i As Integer
         If m_blnInitDone = False Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
-        m_button.m_masksDn.Count()
+        Max0 = m_button.m_masksDn.Count()
         If Max0 = 0 Then Exit Sub
         filenames = New String(Max0 - 1) {}
         colors = New String(Max0 - 1) {}
@@ -1113,7 +1113,7 @@ Public Class TabButton
         Dim i As Integer
         If m_blnInitDone = False Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
-        m_button.m_masksDn.Count()
+        Max0 = m_button.m_masksDn.Count()
         If Max0 < 2 Then Exit Sub
         filenames = New String(Max0 - 1) {}
         colors = New String(Max0 - 1) {}
@@ -1141,7 +1141,7 @@ Public Class TabButton
         Dim i As Integer
         If m_blnInitDone = False Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
-        m_button.m_masksOver.Count()
+        Max0 = m_button.m_masksOver.Count()
         If Max0 = 0 Then Exit Sub
         filenames = New String(Max0 - 1) {}
         colors = New String(Max0 - 1) {}
@@ -1169,7 +1169,7 @@ Public Class TabButton
         Dim i As Integer
         If m_blnInitDone = False Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
-        m_button.m_masksOver.Count()
+        Max0 = m_button.m_masksOver.Count()
         If Max0 < 2 Then Exit Sub
         filenames = New String(Max0 - 1) {}
         colors = New String(Max0 - 1) {}
