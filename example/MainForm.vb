@@ -36,9 +36,9 @@ Public Class MainForm
 
         Dim menu As New MenuStrip
         Dim menuFile As New ToolStripMenuItem("&File")
-        menuFile.DropDownItems.Add(New ToolStripMenuItem("&Save", Nothing, Sub() SavePage(), Keys.Control Or Keys.S))
-        menuFile.DropDownItems.Add(New ToolStripMenuItem("&Export", Nothing, Sub() ExportPage(), Keys.Control Or Keys.E))
-        menuFile.DropDownItems.Add(New ToolStripMenuItem("&Quit", Nothing, Sub() Close(), Keys.Control Or Keys.Q))
+        menuFile.DropDownItems.Add(New ToolStripMenuItem("&Save", Nothing, Sub() SavePage()) With {.ShortcutKeys = Keys.Control Or Keys.S})
+        menuFile.DropDownItems.Add(New ToolStripMenuItem("&Export", Nothing, Sub() ExportPage()) With {.ShortcutKeys = Keys.Control Or Keys.E})
+        menuFile.DropDownItems.Add(New ToolStripMenuItem("&Quit", Nothing, Sub() Close()) With {.ShortcutKeys = Keys.Control Or Keys.Q})
         menu.Items.Add(menuFile)
         Controls.Add(pnlPage)
         Controls.Add(pnlThumb)

@@ -181,7 +181,8 @@ Namespace KernelManageObject
         ''' </summary>
         Public Sub InitLink(ByVal obj As CLMObject)
             obj.GetBranch(0, m_branch)
-            Init(obj, "Link 0 target:")
+            lstInfo.Items.Add("Object: " & obj.objectname)
+            lstInfo.Items.Add("The box above: the target of link 0")
             txtLink.Text = m_branch.Target
             txtLink.Visible = True
         End Sub

@@ -72,7 +72,7 @@ Namespace LMWebCreatorKernelRes11
             Dim right As Integer = If(NoPalette, Width, Width - 28)
             lblText.SetBounds(LabelOffsetX, 0, Math.Max(0, ComboOffsetX - LabelOffsetX), Height)
             cboColor.SetBounds(ComboOffsetX, 0, Math.Max(20, right - ComboOffsetX), Height)
-            butPalette.SetBounds(Width - 26, 0, 26, cboColor.Height)
+            butPalette.SetBounds(Width - 26, 0, 26, Height)
         End Sub
 
         ''' <summary>
@@ -157,7 +157,8 @@ Namespace LMWebCreatorKernelRes11
 
         Private m_kernel As CLMKernel
         Private m_masks As New List(Of CMask)
-        Private txtSource As New TextBox With {.Bounds = New Rectangle(10, 10, 300, 22)}
+        Private lblSource As New Label With {.Text = "Source", .Bounds = New Rectangle(10, 13, 50, 16)}
+        Private txtSource As New TextBox With {.Bounds = New Rectangle(60, 10, 250, 22)}
         Private WithEvents butSource As New Button With {.Text = "...", .Bounds = New Rectangle(315, 9, 30, 24)}
         Private WithEvents lstMasks As New ListBox With {.Bounds = New Rectangle(10, 40, 335, 120)}
         Private WithEvents cboColor As New UCLibColorCombo With {.Bounds = New Rectangle(10, 168, 200, 22), .NoPalette = True}
@@ -172,7 +173,7 @@ Namespace LMWebCreatorKernelRes11
             FormBorderStyle = FormBorderStyle.FixedDialog
             AcceptButton = butOk
             CancelButton = butCancel
-            Controls.AddRange(New Control() {txtSource, butSource, lstMasks, cboColor, butAdd, butRemove, butOk, butCancel})
+            Controls.AddRange(New Control() {lblSource, txtSource, butSource, lstMasks, cboColor, butAdd, butRemove, butOk, butCancel})
         End Sub
 
         Public Sub Init(ByVal kernel As CLMKernel)
