@@ -138,6 +138,7 @@ Public Class MainForm
     End Sub
 
     Private Sub pnlPage_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles pnlPage.MouseDown
+        pnlPage.Focus()
         If ButtonBounds.Contains(e.Location) Then
             m_object.IsSelected = True
         ElseIf m_object.IsSelected Then

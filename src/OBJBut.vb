@@ -1747,7 +1747,7 @@ Public Class OBJBut
             ' mouse.
             Dim posmouse As Point = m_edittextbox.PointToClient(New Point(mx, my))
             Dim sel As Integer = m_edittextbox.GetCharIndexFromPosition(posmouse)
-            m_edittextbox.SelectionStart = sel
+            m_edittextbox.SelectionStart = Math.Max(sel, 0)
             m_edittextbox.Focus()
         End If
     End Sub

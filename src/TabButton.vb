@@ -285,6 +285,7 @@ Public Class TabButton
     ''' </summary>
     Private Sub SetupPanel()
 
+        PanelToggle.Show()
         Select Case Me.m_button.m_style
             ' Invisible buttons have no label, preview or settings panel.
             Case BUT_INVISIBLE

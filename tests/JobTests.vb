@@ -115,6 +115,9 @@ Public Class JobTests
             Host.Find(Of RadioButton)(tab, "radImage").Checked = True
             Assert.Equal(OBJBut.ButBitmap, h.Button.m_style)
             Assert.Equal(2, h.Kernel.UndoLog.Count)
+            Host.Find(Of RadioButton)(tab, "radInvisible").Checked = True
+            Host.Find(Of RadioButton)(tab, "rad2D").Checked = True
+            Assert.True(Host.Find(Of CheckBox)(tab, "chk2state").Visible)
         End Using
     End Sub
 
@@ -145,7 +148,6 @@ Public Class JobTests
     Public Sub InPlaceEditingCommitsOnEnter()
         Using h As New Host
             h.Obj.IsSelected = True
-            h.Button.m_labelup.text = "Go"
             Dim screen As Point = h.Page.PointToScreen(New Point(h.Obj.x + 10, h.Obj.y + 10))
             h.Button.DoubleClick(screen.X, screen.Y)
             Dim box As TextBox = h.Page.Controls.OfType(Of TextBox)().Single()
