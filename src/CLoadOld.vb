@@ -67,7 +67,7 @@ Public Class CLoadOld
         fio.LoadStringW(label.text)
         If label.text = "NULL" Then
             label.text = ""
-        ElseIf label.text.IndexOf("TT:") >= 0 Then
+        ElseIf label.text.StartsWith("TT:") Then
             label.text = label.text.Substring(3)
         End If
 

@@ -132,6 +132,7 @@ Public Class OBJBut
             TextRenderer.DrawText(gc, text, f, New Point(xt, yt), lf.col, flag)
 
             gc.ResetClip()
+            f.Dispose()
         End Sub
 
         Public Sub GetCSSSetting(ByVal w As Integer, ByVal h As Integer, ByRef cssNormalBold As String, ByRef cssItalic As String, ByRef cssUnderline As String, ByRef cssFontName As String, ByRef cssFontSize As String, ByRef cssTextColor As String, ByRef cssPosition As String, ByRef cssStylePosition As String)
@@ -165,6 +166,8 @@ Public Class OBJBut
             Dim f As Font = lf.CreateFont()
             Dim imgf As Graphics = Graphics.FromHwnd(Nothing)
             Dim size As SizeF = imgf.MeasureString(text, f)
+            imgf.Dispose()
+            f.Dispose()
             Dim w_ As Integer = CInt(size.Width)
             Dim h_ As Integer = CInt(size.Height)
 
@@ -712,6 +715,7 @@ Public Class OBJBut
         alpha = CInt(bgtransparence * 255)
         br = New SolidBrush(Color.FromArgb(alpha, bgr, bgg, bgb))
         graf.FillRectangle(br, xi, yi, wi, hi)
+        br.Dispose()
 
         CType(m_kernel, LMHypKernelWrp11.CLMKernel).FindColorInPalette(contour, ctransparence, cr, cg, cb, cnat)
         aalpha = CInt(ctransparence * 255)
@@ -732,6 +736,7 @@ Public Class OBJBut
 
             pn = New Pen(Color.FromArgb(aalpha, cr, cg, cb), epaisseur)
             graf.DrawRectangle(pn, ddx, ddy, dw, dh)
+            pn.Dispose()
         End If
 
         ' The zoom is the drawn width over the object's own width. It only changes the font when
@@ -1011,6 +1016,8 @@ Public Class OBJBut
                 DrawOver(layerImage, 0, 0, WidthObj, HeightObj, False)
         End Select
         img.Save(filename, ImageFormat.Png)
+        layerImage.Dispose()
+        img.Dispose()
 
         Return filename
     End Function
@@ -1041,7 +1048,7 @@ Public Class OBJBut
         ltrans = CInt(transparence * 255)
 
         Dim backtrans As Boolean = False
-        If transparence < 255 Then
+        If ltrans < 255 Then
             backtrans = True
         End If
 
@@ -1077,6 +1084,7 @@ Public Class OBJBut
                 ' depend on this order.
                 bmpUp.Draw(layerImage, 0, 0)
                 bmpOver.Draw(layerImage, m_objectwrp.w, 0)
+                layerImage.Dispose()
             ElseIf HTMLFileOver Is Nothing Then
                 imgdst = New Bitmap(m_objectwrp.w * 2, m_objectwrp.h, PixelFormat.Format32bppArgb)
                 Dim bmpUp As New CBmp(HTMLFileUp)
@@ -1084,6 +1092,7 @@ Public Class OBJBut
                 Dim layerImage As Graphics = Graphics.FromImage(CType(imgdst, System.Drawing.Image))
                 bmpUp.Draw(layerImage, 0, 0)
                 bmpDn.Draw(layerImage, m_objectwrp.w, 0)
+                layerImage.Dispose()
             Else
                 imgdst = New Bitmap(m_objectwrp.w * 3, m_objectwrp.h, PixelFormat.Format32bppArgb)
                 Dim bmpUp As New CBmp(HTMLFileUp)
@@ -1093,6 +1102,7 @@ Public Class OBJBut
                 bmpUp.Draw(layerImage, 0, 0)
                 bmpDn.Draw(layerImage, m_objectwrp.w, 0)
                 bmpOver.Draw(layerImage, m_objectwrp.w * 2, 0)
+                layerImage.Dispose()
             End If
 
             dstfilename = ExportCreateFilename("")
@@ -1111,6 +1121,7 @@ Public Class OBJBut
             ' The strip is written to the destination name with "tmp" appended.
             ' OptimiseFileCompare gets both names, and its result is the path returned.
             imgdst.Save(tmpfilename, ImageFormat.Png)
+            imgdst.Dispose()
             filenames = m_vbh.OptimiseFileCompare(m_kernel, dstfilename, tmpfilename)
             Return filenames
         End If
@@ -1676,6 +1687,8 @@ Public Class OBJBut
         Dim imgf As Graphics = Graphics.FromHwnd(0)
         ' The height of "A" is used as the height of one text line.
         Dim size As SizeF = imgf.MeasureString("A", f)
+        imgf.Dispose()
+        f.Dispose()
 
         Dim y As Integer
         Select Case m_labelup.position
@@ -1761,6 +1774,9 @@ Public Class OBJBut
             Return
         End If
         pp.Controls.Remove(m_edittextbox)
+        Dim f As Font = m_edittextbox.Font
+        m_edittextbox.Dispose()
+        f.Dispose()
         m_edittextbox = Nothing
     End Sub
 

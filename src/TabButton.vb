@@ -252,7 +252,7 @@ Public Class TabButton
             End If
 
             Me.m_button.m_masksOver = New CMask() {}
-            If lb.Over Is Nothing Then
+            If lb.Over Is Nothing OrElse lb.Over.Filename Is Nothing Then
                 Me.m_button.m_srcfilenameOver = ""
             Else
                 If CopyFileSrcDest(lbconnect, lb.Over) = False Then Exit Sub
@@ -978,7 +978,7 @@ Public Class TabButton
         Dim x, y, w, h As Integer
         Dim maxw As Integer = PanelBackPreview.Width - 4
         Dim maxh As Integer = PanelBackPreview.Height - 4
-        If m_objwrp.w > PanelBackPreview.Width Or m_objwrp.h > maxh Then
+        If m_objwrp.w > maxw Or m_objwrp.h > maxh Then
             LMWebCreatorKernelRes11.VBHelpers.GetBestFitRect(m_objwrp.w, m_objwrp.h, maxw, maxh, x, y, w, h)
         Else
             w = m_objwrp.w
@@ -1193,6 +1193,7 @@ Public Class TabButton
     End Sub
 
     Private Sub PressCheckUseRaisedColorSettings_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles PressCheckUseRaisedColorSettings.CheckedChanged
+        If m_blnInitDone = False Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
         ' While checked, the pressed colours follow the raised ones and their editor is disabled.
         m_button.m_DownUse2DUpColorSetting = PressCheckUseRaisedColorSettings.Checked
@@ -1201,6 +1202,7 @@ Public Class TabButton
     End Sub
 
     Private Sub OverCheckUseRaisedColorSettings_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OverCheckUseRaisedColorSettings.CheckedChanged
+        If m_blnInitDone = False Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
         m_button.m_OverUse2DUpColorSetting = OverCheckUseRaisedColorSettings.Checked
         UC2DOver.Enabled = Not OverCheckUseRaisedColorSettings.Checked
