@@ -116,7 +116,7 @@ Public Class OBJBut
             ' A 1 px inset keeps the text off the outer line of the frame.
             gc.SetClip(New Rectangle(xi + 1, yi + 1, wi - 2, hi - 2))
 
-            Dim xt As Integer = xi + labelx + dx + 0
+            Dim xt As Integer = xi + labelx + dx
             Dim yt As Integer = yi + labely + dy
 
             ' Style 0 puts a white copy 1 px below-right of the text, and style 2 puts one 1 px
@@ -162,7 +162,6 @@ Public Class OBJBut
             Dim g As Integer = lf.col.G
             Dim b As Integer = lf.col.B
 
-            Dim oldh As Long = lf.lfHeight
             Dim f As Font = lf.CreateFont()
             Dim imgf As Graphics = Graphics.FromHwnd(Nothing)
             Dim size As SizeF = imgf.MeasureString(text, f)
@@ -460,15 +459,15 @@ Public Class OBJBut
                 ' The array grows by one and the mask is stored in the new last slot. Two masks
                 ' become indexes 0 to 2, with the new mask at 2. An idxbut outside 0 to 2 drops
                 ' the mask.
-                ReDim Preserve m_masksUp(0 To m_masksUp.Count - 1 + 1)
+                ReDim Preserve m_masksUp(0 To m_masksUp.Count)
                 m_masksUp(m_masksUp.Count - 1) = mask
 
             Case 1
-                ReDim Preserve m_masksDn(0 To m_masksDn.Count - 1 + 1)
+                ReDim Preserve m_masksDn(0 To m_masksDn.Count)
                 m_masksDn(m_masksDn.Count - 1) = mask
 
             Case 2
-                ReDim Preserve m_masksOver(0 To m_masksOver.Count - 1 + 1)
+                ReDim Preserve m_masksOver(0 To m_masksOver.Count)
                 m_masksOver(m_masksOver.Count - 1) = mask
 
         End Select
@@ -710,14 +709,14 @@ Public Class OBJBut
         Dim br As SolidBrush
         Dim pn As Pen
 
-        CType(m_kernel, LMHypKernelWrp11.CLMKernel).FindColorInPalette(background, bgtransparence, bgr, bgg, bgb, bgnat)
+        m_kernel.FindColorInPalette(background, bgtransparence, bgr, bgg, bgb, bgnat)
         ' The palette value is used directly as opacity: 1.0 gives alpha 255.
         alpha = CInt(bgtransparence * 255)
         br = New SolidBrush(Color.FromArgb(alpha, bgr, bgg, bgb))
         graf.FillRectangle(br, xi, yi, wi, hi)
         br.Dispose()
 
-        CType(m_kernel, LMHypKernelWrp11.CLMKernel).FindColorInPalette(contour, ctransparence, cr, cg, cb, cnat)
+        m_kernel.FindColorInPalette(contour, ctransparence, cr, cg, cb, cnat)
         aalpha = CInt(ctransparence * 255)
         ' No frame is drawn for thickness 0 or a fully transparent colour.
         If (epaisseur > 0) And (aalpha > 0) Then
@@ -756,11 +755,11 @@ Public Class OBJBut
 
         l = GetLabelDown()
         If m_DownUse2DUpColorSetting Then
-            epaisseur = CInt(m_EpaisseurUp)
+            epaisseur = m_EpaisseurUp
             contour = m_ContourUp
             background = m_BackgroundUp
         Else
-            epaisseur = CInt(m_EpaisseurDn)
+            epaisseur = m_EpaisseurDn
             contour = m_ContourDn
             background = m_BackgroundDn
         End If
@@ -775,11 +774,11 @@ Public Class OBJBut
 
         l = GetLabelOver()
         If m_OverUse2DUpColorSetting Then
-            epaisseur = CInt(m_EpaisseurUp)
+            epaisseur = m_EpaisseurUp
             contour = m_ContourUp
             background = m_BackgroundUp
         Else
-            epaisseur = CInt(m_EpaisseurOver)
+            epaisseur = m_EpaisseurOver
             contour = m_ContourOver
             background = m_BackgroundOver
         End If
@@ -1003,7 +1002,7 @@ Public Class OBJBut
         Dim filename As String
         filename = ExportCreateFilename(suffix)
 
-        Dim layerImage As Graphics = Graphics.FromImage(CType(img, System.Drawing.Image))
+        Dim layerImage As Graphics = Graphics.FromImage(img)
         If backtrans Then
             layerImage.TextRenderingHint = TextRenderingHint.AntiAlias
         End If
@@ -1023,8 +1022,6 @@ Public Class OBJBut
     End Function
 
     Public Function Export2DImageToFile(ByVal butidx As Integer) As String
-        Dim HTMLFile As String = ""
-
         Dim transparence, ltrans As Double
         Dim nat As Integer
         Dim r, g, b As Integer
@@ -1044,7 +1041,7 @@ Public Class OBJBut
                 ctcolor = m_ContourOver
         End Select
 
-        CType(m_kernel, LMHypKernelWrp11.CLMKernel).FindColorInPalette(bgcolor, transparence, r, g, b, nat)
+        m_kernel.FindColorInPalette(bgcolor, transparence, r, g, b, nat)
         ltrans = CInt(transparence * 255)
 
         Dim backtrans As Boolean = False
@@ -1052,21 +1049,14 @@ Public Class OBJBut
             backtrans = True
         End If
 
-        CType(m_kernel, LMHypKernelWrp11.CLMKernel).FindColorInPalette(ctcolor, transparence, r, g, b, nat)
-        Dim pent As Integer
-        pent = CInt(transparence * 255)
+        m_kernel.FindColorInPalette(ctcolor, transparence, r, g, b, nat)
 
-        HTMLFile = ExportDrawToFile(butidx, backtrans)
-
-        Return HTMLFile
+        Return ExportDrawToFile(butidx, backtrans)
     End Function
 
     Public Function MergeImage(ByVal HTMLFileUp As String, _
                                ByVal HTMLFileDown As String, _
                                ByVal HTMLFileOver As String) As String
-        Dim filenames As String
-
-
         ' With only an up image there is nothing to merge, and that file is kept as it is.
         If HTMLFileDown Is Nothing And HTMLFileOver Is Nothing Then
             Return m_kernel.FileToRelatifPathWeb(HTMLFileUp)
@@ -1078,7 +1068,7 @@ Public Class OBJBut
                 imgdst = New Bitmap(m_objectwrp.w * 2, m_objectwrp.h, PixelFormat.Format32bppArgb)
                 Dim bmpUp As New CBmp(HTMLFileUp)
                 Dim bmpOver As New CBmp(HTMLFileOver)
-                Dim layerImage As Graphics = Graphics.FromImage(CType(imgdst, System.Drawing.Image))
+                Dim layerImage As Graphics = Graphics.FromImage(imgdst)
                 ' The strip holds the frames left to right in this order: up, then down, then
                 ' over, each m_objectwrp.w wide. The background positions in ExportCSSObject
                 ' depend on this order.
@@ -1089,7 +1079,7 @@ Public Class OBJBut
                 imgdst = New Bitmap(m_objectwrp.w * 2, m_objectwrp.h, PixelFormat.Format32bppArgb)
                 Dim bmpUp As New CBmp(HTMLFileUp)
                 Dim bmpDn As New CBmp(HTMLFileDown)
-                Dim layerImage As Graphics = Graphics.FromImage(CType(imgdst, System.Drawing.Image))
+                Dim layerImage As Graphics = Graphics.FromImage(imgdst)
                 bmpUp.Draw(layerImage, 0, 0)
                 bmpDn.Draw(layerImage, m_objectwrp.w, 0)
                 layerImage.Dispose()
@@ -1098,7 +1088,7 @@ Public Class OBJBut
                 Dim bmpUp As New CBmp(HTMLFileUp)
                 Dim bmpDn As New CBmp(HTMLFileDown)
                 Dim bmpOver As New CBmp(HTMLFileOver)
-                Dim layerImage As Graphics = Graphics.FromImage(CType(imgdst, System.Drawing.Image))
+                Dim layerImage As Graphics = Graphics.FromImage(imgdst)
                 bmpUp.Draw(layerImage, 0, 0)
                 bmpDn.Draw(layerImage, m_objectwrp.w, 0)
                 bmpOver.Draw(layerImage, m_objectwrp.w * 2, 0)
@@ -1122,8 +1112,7 @@ Public Class OBJBut
             ' OptimiseFileCompare gets both names, and its result is the path returned.
             imgdst.Save(tmpfilename, ImageFormat.Png)
             imgdst.Dispose()
-            filenames = m_vbh.OptimiseFileCompare(m_kernel, dstfilename, tmpfilename)
-            Return filenames
+            Return m_vbh.OptimiseFileCompare(m_kernel, dstfilename, tmpfilename)
         End If
     End Function
 
@@ -1389,7 +1378,7 @@ Public Class OBJBut
         ElseIf bmore.IsBranchingSomewhere() Then
             Return True
         Else
-            Dim LMScript As String = CType(m_kernel, LMHypKernelWrp11.CLMKernel).LMScript
+            Dim LMScript As String = m_kernel.LMScript
             Dim eventnames() As String = Nothing
             m_objectwrp.GetEventsName(eventnames)
             Dim usercodeobject As LMScriptParserPrj11.CLMScriptParser10
@@ -1469,7 +1458,7 @@ Public Class OBJBut
             Dim r, g, b, nat As Integer
             ' Palette colours are resolved into the mask objects themselves before they are
             ' applied. An empty mask list leaves bmp untouched.
-            CType(m_kernel, LMHypKernelWrp11.CLMKernel).FindColorInPalette(masks(i).maskcolor.name, transparence, r, g, b, nat)
+            m_kernel.FindColorInPalette(masks(i).maskcolor.name, transparence, r, g, b, nat)
             masks(i).maskcolor.transparence = transparence
             masks(i).maskcolor.r = r
             masks(i).maskcolor.g = g
@@ -1669,9 +1658,9 @@ Public Class OBJBut
     Private Sub m_edittextbox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_edittextbox.LostFocus
         ' An undo step is pushed only when the text really changed, and before the change is made.
         If m_labelup.text <> m_edittextbox.Text Then
-            CType(m_kernel, LMHypKernelWrp11.CLMKernel).PushUndoModifyObject(m_objectwrp, False)
+            m_kernel.PushUndoModifyObject(m_objectwrp, False)
             m_labelup.text = m_edittextbox.Text
-            CType(m_kernel, LMHypKernelWrp11.CLMKernel).ReflectPropertyChange(Me.ObjectName)
+            m_kernel.ReflectPropertyChange(Me.ObjectName)
         End If
     End Sub
 
@@ -1681,9 +1670,7 @@ Public Class OBJBut
     End Sub
 
     Public Function GetEditLabelBound() As System.Drawing.Rectangle
-        Dim oldh As Long = m_labelup.lf.lfHeight
         Dim f As Font = m_labelup.lf.CreateFont()
-        m_labelup.lf.lfHeight = oldh
         Dim imgf As Graphics = Graphics.FromHwnd(0)
         ' The height of "A" is used as the height of one text line.
         Dim size As SizeF = imgf.MeasureString("A", f)
