@@ -80,12 +80,11 @@ Public Class TabButton
 
         Me.UcLibButton1.SetLibBouton(lb)
 
-        ' Style 3 is BUT_BITMAP. The sub-style comes from the raised source file name: "01_*.src"
+        ' The sub-style of a bitmap button comes from the raised source file name: "01_*.src"
         ' gives a standard design, "02_*.src" a picto design, and anything else a plain image. An
         ' empty name, or an exception from FileInfo, leaves the default BUT_SUBBITMAP.
-        If Me.m_button.m_style = 3 Then
-            Dim lfn As String = ""
-            lfn = Me.m_button.m_srcfilenameUp
+        If Me.m_button.m_style = BUT_BITMAP Then
+            Dim lfn As String = Me.m_button.m_srcfilenameUp
             Try
                 If (lfn.Length > 0) Then
                     Dim file As FileInfo = New FileInfo(lfn)
@@ -174,7 +173,7 @@ Public Class TabButton
             If bOk = False Then Return False
         End If
         srcmaskdst.Filename = file
-        Dim Max0 As Integer, i As Object
+        Dim Max0 As Integer, i As Integer
         Max0 = srcmasksrc.Masks.Count
         ' Masks is indexed from 1 here, from 1 to Count.
         For i = 1 To Max0
@@ -791,7 +790,6 @@ Public Class TabButton
             m_button.m_bmpUp.Clear()
             m_button.m_bmpDn.Clear()
             m_button.m_bmpOver.Clear()
-            lfn = ""
             lfn = m_button.m_srcfilenameUp
             Try
                 If lfn.Length > 0 Then
