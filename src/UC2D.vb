@@ -67,10 +67,7 @@ Public Class UC2D
         RaiseEvent EndPaletteFrameChanged()
     End Sub
 
-    ''' <summary>
-    ''' Handles the background combo's End palette event.
-    ''' </summary>
-    Private Sub UcLibColorComboBg_PaletteChanged() Handles UcLibColorComboBg.EndPaletteChanged
+    Private Sub UcLibColorComboBg_EndPaletteChanged() Handles UcLibColorComboBg.EndPaletteChanged
         RaiseEvent EndPaletteBgChanged()
     End Sub
 

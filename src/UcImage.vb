@@ -28,7 +28,6 @@ Public Class UCImage
 
         'Cet appel est requis par le Concepteur Windows Form.
         InitializeComponent()
-        Dim FI As System.IO.FileInfo = New System.IO.FileInfo(System.Windows.Forms.Application.ExecutablePath)
 
         ' Set after InitializeComponent, so this overrides any visibility the designer resources
         ' apply to the mask button.
@@ -55,7 +54,7 @@ Public Class UCImage
         RaiseEvent Setting2Changed()
     End Sub
 
-    Private Sub butFNSelUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butFNSel.Click
+    Private Sub butFNSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butFNSel.Click
         RaiseEvent FNClick()
 
     End Sub
@@ -84,10 +83,7 @@ Public Class UCImage
         RaiseEvent EndPalette1Changed()
     End Sub
 
-    ''' <summary>
-    ''' Handles EndPaletteChanged of combo 2, despite the shorter name.
-    ''' </summary>
-    Private Sub UcLibColorCombo2_PaletteChanged() Handles UcLibColorCombo2.EndPaletteChanged
+    Private Sub UcLibColorCombo2_EndPaletteChanged() Handles UcLibColorCombo2.EndPaletteChanged
         RaiseEvent EndPalette2Changed()
     End Sub
 End Class
