@@ -45,18 +45,17 @@ Public Class ButPropertyClass
         If m_button.m_style <> ButtonStyle.ButtonStyleFromBitmap Then
             Return False
         Else
-            Dim BookMarkFileName As String = ""
-            BookMarkFileName = m_button.m_srcfilenameUp
+            Dim srcfilename As String = m_button.m_srcfilenameUp
             ' A missing source file means the button is not treated as a wizard design.
-            If Not File.Exists(BookMarkFileName) Then
+            If Not File.Exists(srcfilename) Then
                 Return False
             Else
-                Dim fi As FileInfo = New FileInfo(BookMarkFileName)
+                Dim fi As FileInfo = New FileInfo(srcfilename)
                 ' Mid is 1-based, so this needs underscores at characters 3, 6 and 9 and a ".src"
                 ' ending. For example, "ab_cd_ef_x.src" matches. EndsWith is case-sensitive, so
                 ' ".SRC" does not match. Mid returns an empty string on short names, so they fail
                 ' without an error.
-                If BookMarkFileName.EndsWith(".src") And Mid(fi.Name, 3, 1) = "_" And Mid(fi.Name, 6, 1) = "_" And Mid(fi.Name, 9, 1) = "_" Then
+                If srcfilename.EndsWith(".src") And Mid(fi.Name, 3, 1) = "_" And Mid(fi.Name, 6, 1) = "_" And Mid(fi.Name, 9, 1) = "_" Then
                     Return True
                 Else
                     Return False

@@ -45,15 +45,15 @@ Public Class CLoadOld
         Dim iR As Integer
         Dim iG As Integer
         Dim iB As Integer
-        Dim Trans2Y As Integer
+        Dim iTrans As Integer
         Dim Tcol() As String
 
         Tcol = buffer.Split(" ")
         iR = CInt(Tcol(0))
         iG = CInt(Tcol(1))
         iB = CInt(Tcol(2))
-        Trans2Y = CInt(Tcol(3))
-        If Trans2Y = 1 Then
+        iTrans = CInt(Tcol(3))
+        If iTrans = 1 Then
             Return ("ARGB:00" & Right("00" & Hex(iR), 2) & Right("00" & Hex(iG), 2) & Right("00" & Hex(iB), 2))
         Else
             Return ("ARGB:FF" & Right("00" & Hex(iR), 2) & Right("00" & Hex(iG), 2) & Right("00" & Hex(iB), 2))

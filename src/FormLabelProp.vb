@@ -26,7 +26,7 @@ Public Class FormLabelProp
         m_kernel = m_button.m_kernel
         m_objW = w
         m_ObjH = h
-        Dim tsz As String() = plang.Split(CType("-", Char))
+        Dim tsz As String() = plang.Split("-"c)
         lang = tsz(0)
         slang = tsz(1)
     End Sub
@@ -158,7 +158,7 @@ Public Class FormLabelProp
         ' Setting Position in OnActivated raises this event. The guard keeps that from writing the
         ' value back.
         If Me.m_blnInitDone = False Then Return
-        m_labelUp.position = CType(Me.LmTextPosRaised.Position, Integer)
+        m_labelUp.position = Me.LmTextPosRaised.Position
         Me.UpdatePreviewRaised()
     End Sub
 
@@ -222,7 +222,7 @@ Public Class FormLabelProp
 
     Private Sub LmTextPosPressed_PositionChanged() Handles LmTextPosPressed.PositionChanged
         If Me.m_blnInitDone = False Then Return
-        m_labelDown.position = CType(Me.LmTextPosPressed.Position, Integer)
+        m_labelDown.position = Me.LmTextPosPressed.Position
         Me.UpdatePreviewPressed()
 
     End Sub
@@ -303,7 +303,7 @@ Public Class FormLabelProp
 
     Private Sub LmTextPosOver_PositionChanged() Handles LmTextPosOver.PositionChanged
         If Me.m_blnInitDone = False Then Return
-        m_labelOver.position = CType(Me.LmTextPosOver.Position, Integer)
+        m_labelOver.position = Me.LmTextPosOver.Position
         Me.UpdatePreviewOver()
     End Sub
 
